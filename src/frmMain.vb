@@ -59,12 +59,15 @@ Public Class frmMain
                 Exit Sub
             End Try
 
-            While (FileStream.EndOfStream = False)
-                oneline = FileStream.ReadLine()
-                linecnt += 1
-                MakeMark(oneline, linecnt)
-            End While
-            FileStream.Close()
+            Try
+                While (FileStream.EndOfStream = False)
+                    oneline = FileStream.ReadLine()
+                    linecnt += 1
+                    MakeMark(oneline, linecnt)
+                End While
+            Finally
+                FileStream.Close()
+            End Try
 
             logit(ptr & linecnt.ToString & vbTab & "Lines read from file." & vbCrLf)
 
@@ -209,6 +212,8 @@ Public Class frmMain
     Private Function IsValidLatLon(ByVal s As String, ByVal IsLat As Boolean) As Boolean
         Dim f() As String
         f = s.Split(CType(" ", Char()), StringSplitOptions.RemoveEmptyEntries)
+        ' A field of only spaces has no degrees and is a bad line.
+        If f.Length = 0 Then Return False
 
         For i As Integer = 0 To f.GetUpperBound(0)
             Select Case i
@@ -234,6 +239,9 @@ Public Class frmMain
                     ' hemisphere letter.
                     If Not IsValidHemisphere(f(i), IsLat) Then Return False
                     If Val(f(0)) < 0 Then Return False
+                Case Else
+                    ' Nothing may follow the hemisphere letter.
+                    Return False
             End Select
         Next
 

@@ -70,6 +70,7 @@ Public Class frmMainTests
     <Theory>
     <InlineData("45", "")>
     <InlineData("45,,-120", "45 N 120 W")>
+    <InlineData("45,   ,-120", "")>
     <InlineData("x,0", "")>
     <InlineData("90,180", "90 N 180 E")>
     <InlineData("91,0", "")>
