@@ -128,7 +128,6 @@ Public Class frmMain
         f(1) = SignToHemisphere(f(1), False)
 
 
-        m = New clsMark
         m.LatLon = f(0).Trim & " " & f(1).Trim
         ' A third field is taken as the name. Any fields after it are ignored.
         If f.GetUpperBound(0) >= 2 Then m.Name = f(2)
@@ -139,7 +138,6 @@ Public Class frmMain
     End Function
     Private Function WriteFile(ByVal OutputFilename As String) As Integer
         Dim FileStream As System.IO.StreamWriter
-        Dim EmptyString As String = ""
         Dim successfulwrites As Integer = 0
 
         Try
