@@ -32,7 +32,7 @@ Public Class frmMain
         Dim OutputFilename As String = ""
         Dim SuccessfulWrites As Integer
         Dim oneline As String = ""
-        Const ptr As String = "    "
+        Const Indent As String = "    "
         linecnt = 0
 
         'clear any previous run output
@@ -69,21 +69,21 @@ Public Class frmMain
                 FileStream.Close()
             End Try
 
-            logit(ptr & linecnt.ToString & vbTab & "Lines read from file." & vbCrLf)
+            logit(Indent & linecnt.ToString & vbTab & "Lines read from file." & vbCrLf)
 
             'write a new file
             OutputFilename = MakeOutFileName(InputFilename)
             SuccessfulWrites = WriteFile(OutputFilename)
 
-            logit(ptr & SuccessfulWrites.ToString & vbTab & "Marks written to " & OutputFilename)
-            logit(ptr & CommentWhitespaceCnt.ToString & vbTab & "Comment or blank lines.")
+            logit(Indent & SuccessfulWrites.ToString & vbTab & "Marks written to " & OutputFilename)
+            logit(Indent & CommentWhitespaceCnt.ToString & vbTab & "Comment or blank lines.")
 
-            logit(ptr & BadRecords.Count.ToString & vbTab & "Bad lines in file as follows:" & vbCrLf)
+            logit(Indent & BadRecords.Count.ToString & vbTab & "Bad lines in file as follows:" & vbCrLf)
             logit("Line#" & vbTab & "Bad Line")
             logit("-----" & vbTab & "--------")
 
             For Each bb As clsBadRecord In BadRecords
-                logit(ptr & bb.LineNumber & vbTab & bb.Text)
+                logit(Indent & bb.LineNumber & vbTab & bb.Text)
             Next
 
             logit(vbCrLf & "Done.")
